@@ -6,7 +6,7 @@ Public Class CreateTests
         Directory.CreateDirectory(Path.GetDirectoryName(szFile))
         Using bw As New BinaryWriter(File.Create(szFile))
             bw.Write("RIFF0000WAVELIST".ToCharArray) : bw.Write(3) : bw.Write(New Byte(3) {})
-            bw.Write("fmt ".ToCharArray) : bw.Write(16) : bw.Write(65537) : bw.Write(8000) : bw.Write(16000) : bw.Write(1048578)
+            bw.Write("fmt ".ToCharArray) : bw.Write(16) : bw.Write(65537) : bw.Write(8000) : bw.Write(16000) : bw.Write(1048578) ' PCM mono, 8000 Hz, 16 bit
             bw.Write("data".ToCharArray) : bw.Write(lBytes) : bw.Write(New Byte(lBytes - 1) {})
         End Using
     End Sub
