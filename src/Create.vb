@@ -16,13 +16,16 @@ Module Create
         If FWintern.DataDirectory.Path(0) <> STIM.WorkDir Then
             ' Backslashes become # so a subfolder path flattens to one WorkDir name, e.g.
             ' sub\tone.wav -> A_sub#tone.wav.
-            szFile = "A_" & Replace(szAL, "\", "#")
-            ' An existing copy is reused, never overwritten.
-            If Len(Dir(STIM.WorkDir & "\" & szFile)) = 0 Then   ' copy stim to workdir
-                FSO.CopyFile(FWintern.DataDirectory.Path(0) & "\" & szAL, STIM.WorkDir & "\" & szFile)
+            ' An empty left name stays empty, so the duration falls back to the right file.
+            If Len(szAL) > 0 Then
+                szFile = "A_" & Replace(szAL, "\", "#")
+                ' An existing copy is reused, never overwritten.
+                If Len(Dir(STIM.WorkDir & "\" & szFile)) = 0 Then   ' copy stim to workdir
+                    FSO.CopyFile(FWintern.DataDirectory.Path(0) & "\" & szAL, STIM.WorkDir & "\" & szFile)
+                End If
+                ' The ByRef name now refers to the WorkDir copy, which the duration step reads.
+                szAL = szFile
             End If
-            ' The ByRef name now refers to the WorkDir copy, which the duration step reads.
-            szAL = szFile
             szFile = "A_" & Replace(szAR, "\", "#")
             If Len(Dir(STIM.WorkDir & "\" & szFile)) = 0 Then   ' copy stim to workdir
                 FSO.CopyFile(FWintern.DataDirectory.Path(0) & "\" & szAR, STIM.WorkDir & "\" & szFile)
@@ -33,11 +36,13 @@ Module Create
 
         ' Condition B
         If FWintern.DataDirectory.Path(1) <> STIM.WorkDir Then      ' copy stim to workdir
-            szFile = "B_" & Replace(szBL, "\", "#")
-            If Len(Dir(STIM.WorkDir & "\" & szFile)) = 0 Then
-                FSO.CopyFile(FWintern.DataDirectory.Path(1) & "\" & szBL, STIM.WorkDir & "\" & szFile)
+            If Len(szBL) > 0 Then
+                szFile = "B_" & Replace(szBL, "\", "#")
+                If Len(Dir(STIM.WorkDir & "\" & szFile)) = 0 Then
+                    FSO.CopyFile(FWintern.DataDirectory.Path(1) & "\" & szBL, STIM.WorkDir & "\" & szFile)
+                End If
+                szBL = szFile
             End If
-            szBL = szFile
             szFile = "B_" & Replace(szBR, "\", "#")
             If Len(Dir(STIM.WorkDir & "\" & szFile)) = 0 Then   ' copy stim to workdir
                 FSO.CopyFile(FWintern.DataDirectory.Path(1) & "\" & szBR, STIM.WorkDir & "\" & szFile)

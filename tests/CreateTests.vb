@@ -41,6 +41,10 @@ Public Class CreateTests
         lTO = 0
         Assert.Equal("", CopyFiles(lTO, "l.wav", "r.wav", "l.wav", "r.wav"))
         Assert.Equal(100, lTO)
+        ' an empty left name is not copied and stays empty; the right A file sets lTO
+        Dim szAL = ""
+        Assert.Equal("", CopyFiles(lTO, szAL, "r.wav", "", "r.wav"))
+        Assert.Equal({500, ""}, {lTO, szAL})
         ' A in the work directory: nothing of A copied, empty left takes the right's duration
         STIM.WorkDir = szT & "a"
         Dim szAR = "r.wav"
