@@ -7,7 +7,7 @@ Module Create
         On Error GoTo err_handler
 
         Dim FSO As Object
-        FSO = VB.CreateObject("Scripting.FileSystemObject", "")
+        FSO = VB.CreateObject("Scripting.FileSystemObject")
 
         Dim szFile As String
 
